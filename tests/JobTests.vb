@@ -34,6 +34,9 @@ Public Class JobTests
         timer.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Clicks the button with this text, on the form or one panel down.
+    ''' </summary>
     Private Shared Sub Press(box As Form, text As String)
         box.Controls.Cast(Of Control).Concat(box.Controls.Cast(Of Control).SelectMany(Function(c) c.Controls.Cast(Of Control))) _
             .OfType(Of Button).First(Function(b) b.Text = text).PerformClick()
@@ -49,6 +52,7 @@ Public Class JobTests
         Dim message As String = Nothing
         Answer(AddressOf main.btGo.PerformClick,
                Sub(box)
+                   ' Mono's message box draws its text itself and keeps it in this field.
                    message = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
                    Press(box, "OK")
                End Sub)
