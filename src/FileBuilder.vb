@@ -26,145 +26,150 @@ Public Class FileBuilder
         'Stream structure.
         'We need a FileStream and a StreamWriter for each file that we create from the baseDirectory_
         Dim extra_datafile_writer As StreamWriter
-        Dim extra_datafile_stream As FileStream
+        Dim extra_datafile_stream As FileStream = Nothing
 
         'Open read me file at top level
         Dim readme_stream As New FileStream _
         (Me.baseDirectory_ & "/readme.txt", FileMode.Append, FileAccess.Write)
         ' readme_stream is opened in Append mode, so each run adds another header and file list to
-        ' an existing readme.txt. There is no Try in this method, so an I/O error from here on
-        ' leaves build as an exception.
+        ' an existing readme.txt. An I/O error from here on leaves build as an exception, after
+        ' the Finally below has closed the open streams, so the lines written so far are kept.
         Dim readme_writer As New StreamWriter(readme_stream)
+        Try
+            'Write a header in the readme file
+            readme_writer.WriteLine("ZenCart Define Page Generator")
+            readme_writer.WriteLine("^^^^^^^^^^^^^^^^^^^^^^^^^^^^^")
+            readme_writer.WriteLine()
+            readme_writer.WriteLine()
+            readme_writer.WriteLine("Files Generated:")
 
-        'Write a header in the readme file
-        readme_writer.WriteLine("ZenCart Define Page Generator")
-        readme_writer.WriteLine("^^^^^^^^^^^^^^^^^^^^^^^^^^^^^")
-        readme_writer.WriteLine()
-        readme_writer.WriteLine()
-        readme_writer.WriteLine("Files Generated:")
+            '####################################################
+            '########### EXTRA DATAFILES ########################
+            '####################################################
 
-        '####################################################
-        '########### EXTRA DATAFILES ########################
-        '####################################################
+            ' Initialise a file stream for the extra datafile.
+            ' FileMode is create because the file shouldn't exit!
+            extra_datafile_stream = New FileStream _
+                (Me.extraDatafiles_ & "/" & Me.fileName_ & "_filenames.php", _
+                 FileMode.Create, FileAccess.Write)
+            ' FileMode.Create replaces any file already there, so regenerating overwrites edits made
+            ' to it. The same holds for every file below.
+            extra_datafile_writer = New StreamWriter(extra_datafile_stream)
 
-        ' Initialise a file stream for the extra datafile.
-        ' FileMode is create because the file shouldn't exit!
-        extra_datafile_stream = New FileStream _
-            (Me.extraDatafiles_ & "/" & Me.fileName_ & "_filenames.php", _
-             FileMode.Create, FileAccess.Write)
-        ' FileMode.Create replaces any file already there, so regenerating overwrites edits made
-        ' to it. The same holds for every file below.
-        extra_datafile_writer = New StreamWriter(extra_datafile_stream)
+            'Use the extra_datafile_name function to build the file contents
+            extra_datafile_writer.Write(Me.extra_datafiles_name())
 
-        'Use the extra_datafile_name function to build the file contents
-        extra_datafile_writer.Write(Me.extra_datafiles_name())
+            'close writer and stream
+            extra_datafile_writer.Close()
+            extra_datafile_stream.Close()
 
-        'close writer and stream
-        extra_datafile_writer.Close()
-        extra_datafile_stream.Close()
-
-        'Write to the readme file, 
-        readme_writer.WriteLine(Me.extraDatafiles_ & "/" & Me.fileName_ & "_filenames.php")
+            'Write to the readme file, 
+            readme_writer.WriteLine(Me.extraDatafiles_ & "/" & Me.fileName_ & "_filenames.php")
 
 
-        '########################################################################
-        '#### includes/languages/english/extra_definitions/[template]/[file.php]
-        '########################################################################
-        extra_datafile_stream = New FileStream _
-            (Me.eng_extraDef_template_ & "/" & Me.fileName_ & ".php", _
-             FileMode.Create, FileAccess.Write)
-        extra_datafile_writer = New StreamWriter(extra_datafile_stream)
-        extra_datafile_writer.Write(Me.extra_defs)
-        extra_datafile_writer.Close()
-        extra_datafile_stream.Close()
-        readme_writer.WriteLine(Me.eng_extraDef_template_ & "/" & Me.fileName_ & ".php")
+            '########################################################################
+            '#### includes/languages/english/extra_definitions/[template]/[file.php]
+            '########################################################################
+            extra_datafile_stream = New FileStream _
+                (Me.eng_extraDef_template_ & "/" & Me.fileName_ & ".php", _
+                 FileMode.Create, FileAccess.Write)
+            extra_datafile_writer = New StreamWriter(extra_datafile_stream)
+            extra_datafile_writer.Write(Me.extra_defs)
+            extra_datafile_writer.Close()
+            extra_datafile_stream.Close()
+            readme_writer.WriteLine(Me.eng_extraDef_template_ & "/" & Me.fileName_ & ".php")
 
-        '########################################################################
-        '#### includes/languages/english/html_includes/define_[file.php]
-        '########################################################################
-        extra_datafile_stream = New FileStream _
-            (Me.eng_html_ & "/" & "define_" & Me.fileName_ & ".php", _
-            FileMode.Create, FileAccess.Write)
-        extra_datafile_writer = New StreamWriter(extra_datafile_stream)
-        ' The same content goes to the shared folder and the template folder. As its own note
-        ' says, the template copy overrides the other.
-        extra_datafile_writer.Write(Me.html_includes)
-        extra_datafile_writer.Close()
-        extra_datafile_stream.Close()
-        readme_writer.WriteLine(Me.eng_html_ & "/" & "define_" & Me.fileName_ & ".php")
+            '########################################################################
+            '#### includes/languages/english/html_includes/define_[file.php]
+            '########################################################################
+            extra_datafile_stream = New FileStream _
+                (Me.eng_html_ & "/" & "define_" & Me.fileName_ & ".php", _
+                FileMode.Create, FileAccess.Write)
+            extra_datafile_writer = New StreamWriter(extra_datafile_stream)
+            ' The same content goes to the shared folder and the template folder. As its own note
+            ' says, the template copy overrides the other.
+            extra_datafile_writer.Write(Me.html_includes)
+            extra_datafile_writer.Close()
+            extra_datafile_stream.Close()
+            readme_writer.WriteLine(Me.eng_html_ & "/" & "define_" & Me.fileName_ & ".php")
 
-        '########################################################################
-        '#### includes/languages/english/html_includes/[ template ]/define_[file.php]
-        '########################################################################
+            '########################################################################
+            '#### includes/languages/english/html_includes/[ template ]/define_[file.php]
+            '########################################################################
 
-        extra_datafile_stream = New FileStream _
-            (Me.eng_html_template_ & "/" & "define_" & Me.fileName_ & ".php", _
-            FileMode.Create, FileAccess.Write)
-        extra_datafile_writer = New StreamWriter(extra_datafile_stream)
-        extra_datafile_writer.Write(Me.html_includes)
-        extra_datafile_writer.Close()
-        extra_datafile_stream.Close()
-        readme_writer.WriteLine(Me.eng_html_template_ & "/" & "define_" & Me.fileName_ & ".php")
+            extra_datafile_stream = New FileStream _
+                (Me.eng_html_template_ & "/" & "define_" & Me.fileName_ & ".php", _
+                FileMode.Create, FileAccess.Write)
+            extra_datafile_writer = New StreamWriter(extra_datafile_stream)
+            extra_datafile_writer.Write(Me.html_includes)
+            extra_datafile_writer.Close()
+            extra_datafile_stream.Close()
+            readme_writer.WriteLine(Me.eng_html_template_ & "/" & "define_" & Me.fileName_ & ".php")
 
-        '########################################################################
-        '#### includes/languages/english/[ template ]/[file.php]
-        '########################################################################
-        extra_datafile_stream = New FileStream _
-            (Me.eng_template_ & "/" & Me.fileName_ & ".php", _
-            FileMode.Create, FileAccess.Write)
-        extra_datafile_writer = New StreamWriter(extra_datafile_stream)
-        extra_datafile_writer.Write(Me.eng_temp)
-        extra_datafile_writer.Close()
-        extra_datafile_stream.Close()
-        readme_writer.WriteLine(Me.eng_template_ & "/" & Me.fileName_ & ".php")
+            '########################################################################
+            '#### includes/languages/english/[ template ]/[file.php]
+            '########################################################################
+            extra_datafile_stream = New FileStream _
+                (Me.eng_template_ & "/" & Me.fileName_ & ".php", _
+                FileMode.Create, FileAccess.Write)
+            extra_datafile_writer = New StreamWriter(extra_datafile_stream)
+            extra_datafile_writer.Write(Me.eng_temp)
+            extra_datafile_writer.Close()
+            extra_datafile_stream.Close()
+            readme_writer.WriteLine(Me.eng_template_ & "/" & Me.fileName_ & ".php")
 
-        '########################################################################
-        '#### includes/modules/pages/[ page name ]/header_php.php
-        '########################################################################
-        extra_datafile_stream = New FileStream _
-            (Me.mod_page_pageName_ & "/" & "header_php.php", _
-            FileMode.Create, FileAccess.Write)
-        extra_datafile_writer = New StreamWriter(extra_datafile_stream)
-        ' header_php.php sets $define_page, which the tpl_ file from page_template requires. It
-        ' also uses the FILENAME_DEFINE_ constant from the datafile written first, so both must
-        ' come from the same defineName_.
-        extra_datafile_writer.Write(Me.header)
-        extra_datafile_writer.Close()
-        extra_datafile_writer.Close()
-        readme_writer.WriteLine(Me.mod_page_pageName_ & "/" & "header_php.php")
+            '########################################################################
+            '#### includes/modules/pages/[ page name ]/header_php.php
+            '########################################################################
+            extra_datafile_stream = New FileStream _
+                (Me.mod_page_pageName_ & "/" & "header_php.php", _
+                FileMode.Create, FileAccess.Write)
+            extra_datafile_writer = New StreamWriter(extra_datafile_stream)
+            ' header_php.php sets $define_page, which the tpl_ file from page_template requires. It
+            ' also uses the FILENAME_DEFINE_ constant from the datafile written first, so both must
+            ' come from the same defineName_.
+            extra_datafile_writer.Write(Me.header)
+            extra_datafile_writer.Close()
+            extra_datafile_writer.Close()
+            readme_writer.WriteLine(Me.mod_page_pageName_ & "/" & "header_php.php")
 
-        '########################################################################
-        '#### includes/templates/[template]/templates/tpl_[pageName]_default.php
-        '########################################################################
-        extra_datafile_stream = New FileStream _
-            (Me.tem_template_tem_ & "/" & "tpl_" & Me.fileName_ & "_default.php", _
-            FileMode.Create, FileAccess.Write)
-        extra_datafile_writer = New StreamWriter(extra_datafile_stream)
-        extra_datafile_writer.Write(Me.page_template)
-        extra_datafile_writer.Close()
-        extra_datafile_writer.Close()
-        readme_writer.WriteLine(Me.tem_template_tem_ & "/" & "tpl_" & _
-                                     Me.fileName_ & "_default.php")
+            '########################################################################
+            '#### includes/templates/[template]/templates/tpl_[pageName]_default.php
+            '########################################################################
+            extra_datafile_stream = New FileStream _
+                (Me.tem_template_tem_ & "/" & "tpl_" & Me.fileName_ & "_default.php", _
+                FileMode.Create, FileAccess.Write)
+            extra_datafile_writer = New StreamWriter(extra_datafile_stream)
+            extra_datafile_writer.Write(Me.page_template)
+            extra_datafile_writer.Close()
+            extra_datafile_writer.Close()
+            readme_writer.WriteLine(Me.tem_template_tem_ & "/" & "tpl_" & _
+                                         Me.fileName_ & "_default.php")
 
-        'All files written, finalise readme file
-        '########################################################################
-        'readme.txt finishing information
-        '########################################################################
-        readme_writer.WriteLine()
-        readme_writer.WriteLine()
-        readme_writer.WriteLine("After copying these files to your zencart " & _
-                            "installation directory, you can link to this page" & _
-                            " using the following link:")
-        ' main_page takes fileName_, the same name used for the modules/pages folder, so the link
-        ' and the folder stay in step.
-        readme_writer.WriteLine("http://yourdomain.com/zencart_directory/" & _
-                            "index.php?main_page=" & Me.fileName_)
+            'All files written, finalise readme file
+            '########################################################################
+            'readme.txt finishing information
+            '########################################################################
+            readme_writer.WriteLine()
+            readme_writer.WriteLine()
+            readme_writer.WriteLine("After copying these files to your zencart " & _
+                                "installation directory, you can link to this page" & _
+                                " using the following link:")
+            ' main_page takes fileName_, the same name used for the modules/pages folder, so the link
+            ' and the folder stay in step.
+            readme_writer.WriteLine("http://yourdomain.com/zencart_directory/" & _
+                                "index.php?main_page=" & Me.fileName_)
 
-        readme_writer.WriteLine()
-        readme_writer.WriteLine()
+            readme_writer.WriteLine()
+            readme_writer.WriteLine()
 
-        readme_writer.Close()
-        readme_stream.Close()
+            readme_writer.Close()
+            readme_stream.Close()
+        Finally
+            ' On success these are closed already; Close again does nothing.
+            If extra_datafile_stream IsNot Nothing Then extra_datafile_stream.Close()
+            readme_writer.Close()
+        End Try
 
         ' Reached only when every file above was written without an exception.
         MsgBox("Operation successful, files and directories built.", MsgBoxStyle.OkOnly, "Success")
