@@ -5,12 +5,6 @@ Public NotInheritable Class aboutBoxAbout
 
     Private Sub AboutBox1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Set the title of the form.
-        Dim applicationTitle As String
-        If My.Application.Info.Title <> "" Then
-            applicationTitle = My.Application.Info.Title
-        Else
-            applicationTitle = System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
-        End If
         Me.Text = "About " & "Define Pages Generator v0.3"
         ' Initialize all of the text displayed on the About Box.
         Me.LabelProductName.Text = "Define Pages Generator"

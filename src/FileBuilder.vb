@@ -21,8 +21,6 @@ Public Class FileBuilder
     'Write files function
     'Write all files contained in the zen-cart directory structure for the new Define Page
     Private Sub write_files()
-        Dim lowerName As String = Me.PageName.ToLower
-
         'Stream structure.
         'We need a FileStream and a StreamWriter for each file that we create from the baseDirectory_
         Dim extra_datafile_writer As StreamWriter

@@ -4,9 +4,6 @@
 ''' </summary>
 Public Class MainForm
 
-    ' Create reference to hold information we need.
-    Dim info As String
-
     Private Sub BtFileBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtFileBrowse.Click
 
         ' Show the FolderBrowserDialog.
