@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' One test per job in ../shared/JOBS.md, through the program's own forms. All window tests sit in
+''' One test per job of the program, through its own forms. All window tests sit in
 ''' this one class, so xunit runs them one after another on one thread.
 ''' </summary>
 Public Class JobTests
